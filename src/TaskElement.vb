@@ -157,6 +157,7 @@ Public Class TaskElement
     Private Sub Me_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles MyBase.MouseMove
 
         If Me.LocalInteractive Then
+            RaiseEvent TaskMouseMove(Me, e)
             If e.Button = MouseButtons.Left And (Control.ModifierKeys <> Keys.Control) Then
                 ' A drag starts only after the left button has been held down for more than 100ms
                 ' since MouseDown, so a quick click stays a click. Holding Control alone
@@ -173,6 +174,12 @@ Public Class TaskElement
                 End If
             End If
         End If
+
+    End Sub
+
+    Private Sub Me_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.GotFocus
+
+        If Me.LocalInteractive Then RaiseEvent TaskGotFocus(Me, e)
 
     End Sub
 

@@ -373,13 +373,15 @@ Public Class MetroButton
     End Function
 
     ''' <summary>
-    ''' The icon as it is drawn: scaled, inverted when InvertIconColours, and faded to
-    ''' DisabledOpacity while the button is disabled.
+    ''' The icon as it is drawn: inverted when InvertIconColours, scaled, and faded to
+    ''' DisabledOpacity while the button is disabled. Inverting comes first because it copies the
+    ''' source's resolution, which a freshly resized bitmap may lack.
     ''' </summary>
     Private Function StateIcon() As Image
         If LocalIcon Is Nothing Then Return Nothing
-        Dim oImage As Image = ResizeImage(LocalIcon, LocalIconScaling)
+        Dim oImage As Image = LocalIcon
         If LocalInvertIconColours Then oImage = InvertImageColors(oImage)
+        oImage = ResizeImage(oImage, LocalIconScaling)
         If Not Me.Enabled Then oImage = FadeImage(CType(oImage, Bitmap), LocalDisabledOpacity)
         Return oImage
     End Function

@@ -93,6 +93,15 @@ Public Class Calendar
     End Sub
 
     ''' <summary>
+    ''' Under Mono the grid makes its first cell current when the binding context changes, which
+    ''' happens after Load when the host form is shown, so the date is selected again.
+    ''' </summary>
+    Protected Overrides Sub OnBindingContextChanged(ByVal e As System.EventArgs)
+        MyBase.OnBindingContextChanged(e)
+        If grdCalendar.Rows.Count > 0 Then SetDate(Me.CurrentDate)
+    End Sub
+
+    ''' <summary>
     ''' Changing BackColor restyles both buttons and replaces colours set on them directly.
     ''' </summary>
     Private Sub Calendar_BackColorChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.BackColorChanged

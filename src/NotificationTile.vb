@@ -50,7 +50,7 @@ Public Class NotificationTile
         If Not LocalSelected Then Me.BackColor = LocalBackColor
     End Sub
 
-    Private Sub lblLine1_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles lblLine1.TextChanged
+    Private Sub lblLine1_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles lblLine1.TextChanged, lblLine1.SizeChanged
         ' The title auto-sizes, so its Right follows the new text and the timestamp stays 10
         ' pixels after it.
         Me.lblDateTime.Left = Me.lblLine1.Right + 10

@@ -2,13 +2,6 @@ Imports MisaRo
 
 Public Class TaskElementTests
 
-    Private Shared Function Pixel(ByVal tile As TaskElement, ByVal x As Integer, ByVal y As Integer) As Color
-        Using bmp As New Bitmap(tile.Width, tile.Height)
-            tile.DrawToBitmap(bmp, New Rectangle(0, 0, tile.Width, tile.Height))
-            Return bmp.GetPixel(x, y)
-        End Using
-    End Function
-
     <Fact>
     Public Sub Hover_LightensTheBaseColourAndLeaveRestoresIt()
         Dim tile As New TaskElement With {.BaseColor = Color.SteelBlue}

@@ -5,13 +5,6 @@ Imports MisaRo
 ''' </summary>
 Public Class TileTests
 
-    Private Shared Function Pixel(ByVal oControl As Control, ByVal x As Integer, ByVal y As Integer) As Color
-        Using bmp As New Bitmap(oControl.Width, oControl.Height)
-            oControl.DrawToBitmap(bmp, New Rectangle(0, 0, oControl.Width, oControl.Height))
-            Return bmp.GetPixel(x, y)
-        End Using
-    End Function
-
     <Fact>
     Public Sub Legend_PlacesDotsAndLabelsLeftToRight()
         Dim legend As New Legend

@@ -2,7 +2,8 @@ Imports System.Reflection
 
 ''' <summary>
 ''' Brings user input to a control the way Windows Forms does, through its protected On... method,
-''' and hosts controls on a shown form where Load and focus need one.
+''' reads back what a control paints, and hosts controls on a shown form where Load and focus need
+''' one.
 ''' </summary>
 Module UI
 
@@ -16,6 +17,13 @@ Module UI
 
     Function Child(Of T As Control)(ByVal oParent As Control, ByVal sName As String) As T
         Return CType(oParent.Controls.Find(sName, True)(0), T)
+    End Function
+
+    Function Pixel(ByVal oControl As Control, ByVal x As Integer, ByVal y As Integer) As Color
+        Using bmp As New Bitmap(oControl.Width, oControl.Height)
+            oControl.DrawToBitmap(bmp, New Rectangle(0, 0, oControl.Width, oControl.Height))
+            Return bmp.GetPixel(x, y)
+        End Using
     End Function
 
     Function Host(ByVal ParamArray oControls() As Control) As Form

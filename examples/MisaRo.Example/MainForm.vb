@@ -43,7 +43,7 @@ Public Class MainForm
         leave.Columns.Add("DateEntry")
         leave.Columns.Add("ParentID", GetType(Integer))
         leave.Columns.Add("Reason")
-        leave.Rows.Add(monday.AddDays(1).ToString("yyyy-MM-dd"), 2, "Annual leave")
+        leave.Rows.Add(monday.AddDays(1).ToString("yyyy-MM-dd"), 1, "Annual leave")
 
         Dim row As New Row With {.ID = "1", .Location = New Point(10, 70), .Size = New Size(700, 91), .TitleText = "Alex", .SubTitleText = "Technician", .DraggablePartsPerHour = 4, .Weighting = 1}
         Controls.Add(row)

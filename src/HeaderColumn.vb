@@ -128,7 +128,7 @@ Public Class HeaderColumn
                 End If
                 ' Tag holds the fraction of an hour the column covers. For 7:30 to 10:15 (2.75
                 ' hrs), the tags are 0.5, 1, 1 and 0.25.
-                .Tag = LocalStartTime.Minute / 60
+                .Tag = (60 - LocalStartTime.Minute) / 60
             End If
 
             If Me.ShortcutHours Then

@@ -52,6 +52,12 @@ Public Class HeaderTests
         Assert.Equal({"", "8 a", "9 a", ""}, Child(Of TableLayoutPanel)(partDay, "panHours").Controls.Cast(Of Label).Select(Function(l) l.Text))
         Assert.Equal(8, HourTags(header.Columns(2)).Length)
         Assert.Equal({18.2F, 36.4F, 36.4F, 9.1F}, Child(Of TableLayoutPanel)(partDay, "panHours").ColumnStyles.Cast(Of ColumnStyle).Select(Function(s) s.Width))
+
+        ' A :45 start covers a quarter of its first hour, and the widths still fill the day.
+        header.AddColumn(Monday.AddDays(2), #8:45:00 AM#, #1:30:00 PM#, "Wed 16", "", "")
+        Dim quarterDay As HeaderColumn = header.Columns(3)
+        Assert.Equal({0.25D, 1D, 1D, 1D, 1D, 0.5D}, HourTags(quarterDay))
+        Assert.InRange(Child(Of TableLayoutPanel)(quarterDay, "panHours").ColumnStyles.Cast(Of ColumnStyle).Sum(Function(s) s.Width), 99.5F, 100.5F)
     End Sub
 
     <Fact>

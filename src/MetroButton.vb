@@ -109,6 +109,7 @@ Public Class MetroButton
         End Get
         Set(ByVal value As BorderShapeValues)
             LocalBorderShape = value
+            UpdateRegion()
             Me.Invalidate()
         End Set
     End Property
@@ -350,9 +351,29 @@ Public Class MetroButton
         Me.Invalidate()
         MyBase.OnTextChanged(e)
     End Sub
+
+    Protected Overrides Sub OnSizeChanged(ByVal e As EventArgs)
+        UpdateRegion()
+        MyBase.OnSizeChanged(e)
+    End Sub
 #End Region
 
 #Region "Paint"
+    ''' <summary>
+    ''' A Circular button is clipped to its circle, so that its parent shows outside it rather than
+    ''' its BackColor. A Rectangle button fills the whole control.
+    ''' </summary>
+    Private Sub UpdateRegion()
+        If LocalBorderShape = BorderShapeValues.Circular Then
+            Using oPath As New Drawing2D.GraphicsPath
+                oPath.AddEllipse(Me.ClientRectangle)
+                Me.Region = New Region(oPath)
+            End Using
+        Else
+            Me.Region = Nothing
+        End If
+    End Sub
+
     ''' <summary>
     ''' Picks the colour of the current state: disabled, then pressed or selected, then hover, then
     ''' focused. An Empty state colour falls back to the normal one.
@@ -393,6 +414,8 @@ Public Class MetroButton
         Dim cFore As Color = StateColor(Me.ForeColor, LocalHoverForeColor, LocalClickForeColor, LocalFocusForeColor, LocalDisabledForeColor)
 
         g.SmoothingMode = Drawing2D.SmoothingMode.HighQuality
+        ' The pixels at the rim of a Circular button's Region take its parent's colour, not BackColor.
+        If LocalBorderShape = BorderShapeValues.Circular And Me.Parent IsNot Nothing Then g.Clear(Me.Parent.BackColor)
         ' The outline is centred on the shape's edge, so the shape is inset by half the border to
         ' keep the whole stroke inside the control.
         Dim rShape As New RectangleF(LocalBorderSize / 2, LocalBorderSize / 2, Me.Width - LocalBorderSize - 1, Me.Height - LocalBorderSize - 1)

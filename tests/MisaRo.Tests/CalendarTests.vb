@@ -91,7 +91,7 @@ Public Class CalendarTests
             Assert.Equal(Color.FromArgb(75, 75, 75), button.HoverBackColor)
             Assert.Equal(Color.FromArgb(125, 125, 125), button.ClickBackColor)
             Assert.False(button.InvertIconColours)
-            ' Round: the green square's corner lies outside the button, so the calendar shows there.
+            ' Round: the square's corner lies outside the button, so the calendar shows there.
             Assert.False(button.Region.IsVisible(1, 1))
             Assert.True(button.Region.IsVisible(button.Width \ 2, button.Height \ 2))
         Next

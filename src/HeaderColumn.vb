@@ -161,9 +161,9 @@ Public Class HeaderColumn
     End Sub
     Public Sub ClearAll()
         Dim i As Integer
-        ' Remove all existing columns
+        ' Remove all existing columns. The designer's lblHour stays, because SetHours reuses it.
         For i = HourLabels.Count To 1 Step -1
-            CType(HourLabels.Item(i), Label).Dispose()
+            If HourLabels.Item(i) IsNot lblHour Then CType(HourLabels.Item(i), Label).Dispose()
         Next
         HourLabels = New Collection
         panHours.Controls.Clear()

@@ -38,6 +38,7 @@ Public Class Row
     Private DraggableParts As Decimal
     Private DraggedOverPart As Decimal
     Private CursorBitmap As Bitmap
+    Private DragCursor As System.Windows.Forms.Cursor
 #End Region
 
 #Region "New"
@@ -254,6 +255,8 @@ Public Class Row
                     Else
                         .BackColor = NextColor
                     End If
+                Else
+                    .BackColor = NextColor
                 End If
                 ' The stripe advances for leave days too, so a column's colour depends on its
                 ' position and not on what is around it.
@@ -329,16 +332,18 @@ Public Class Row
 #Region "Drag & Drop"
     ''' <summary>
     ''' Builds a 32 pixel high image as wide as the title, with the icon at (4,4) and the title text
-    ''' at (28,8). It is stored in CursorBitmap and replaced on every call.
+    ''' at (28,8). It is stored in CursorBitmap and replaces, and disposes, the one before.
     ''' </summary>
     Private Function CreateCursorBitmap() As Bitmap
         Dim rect As New Rectangle(0, 0, panTitle.Width, 32)
+        If CursorBitmap IsNot Nothing Then CursorBitmap.Dispose()
         CursorBitmap = New Bitmap(rect.Width, rect.Height)
         Dim oGfx As Graphics = Graphics.FromImage(CursorBitmap)
-        oGfx.FillRectangle(New SolidBrush(Color.Gainsboro), rect)
+        oGfx.FillRectangle(Brushes.Gainsboro, rect)
         oGfx.DrawRectangle(New Pen(Brushes.Silver, 2), rect)
         oGfx.DrawImage(My.Resources.ResourceManager.GetObject(LocalIcon), 4, 4)
-        oGfx.DrawString(LocalTitleText, New Font("Open Sans", 10), New SolidBrush(Color.Black), 28, 8)
+        oGfx.DrawString(LocalTitleText, New Font("Open Sans", 10), Brushes.Black, 28, 8)
+        oGfx.Dispose()
         Return CursorBitmap
     End Function
     Private Sub Me_DragEnter(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles panTitle.DragEnter
@@ -355,7 +360,8 @@ Public Class Row
     End Sub
     ''' <summary>
     ''' A failure while building the cursor bitmap skips the rest of that statement instead of
-    ''' aborting the drag. The default cursor is used for any effect other than Move.
+    ''' aborting the drag. The default cursor is used for any effect other than Move. The cursor is
+    ''' built once a drag and disposed when the drag ends.
     ''' </summary>
     Private Sub Me_GiveFeedback(ByVal sender As Object, ByVal e As System.Windows.Forms.GiveFeedbackEventArgs) Handles panTitle.GiveFeedback
         'This event is fired while dragging
@@ -363,7 +369,8 @@ Public Class Row
         e.UseDefaultCursors = False
         If e.Effect = DragDropEffects.Move Then
             e.UseDefaultCursors = False
-            Windows.Forms.Cursor.Current = New System.Windows.Forms.Cursor(CreateCursorBitmap.GetHicon)
+            If DragCursor Is Nothing Then DragCursor = New System.Windows.Forms.Cursor(CreateCursorBitmap.GetHicon)
+            Windows.Forms.Cursor.Current = DragCursor
         Else
             e.UseDefaultCursors = True
         End If
@@ -391,7 +398,9 @@ Public Class Row
                     ' The line is drawn outside Paint, so the next repaint wipes it. Refresh first
                     ' clears the line left by the other half.
                     Me.Refresh()
-                    panTitle.CreateGraphics.FillRectangle(oBrushDarkDefault, 0, iLineTopDefault, panTitle.Width, 2)
+                    Dim gTitle As Graphics = panTitle.CreateGraphics
+                    gTitle.FillRectangle(oBrushDarkDefault, 0, iLineTopDefault, panTitle.Width, 2)
+                    gTitle.Dispose() : oBrushDarkDefault.Dispose()
                 End If
             End If
         End If
@@ -422,6 +431,7 @@ Public Class Row
     Private Sub Me_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles panTitle.MouseMove
         If e.Button = Windows.Forms.MouseButtons.Left Then
             panTitle.DoDragDrop(Me, DragDropEffects.Move)
+            If DragCursor IsNot Nothing Then DragCursor.Dispose() : DragCursor = Nothing
         End If
     End Sub
 

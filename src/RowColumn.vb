@@ -45,6 +45,7 @@ Public Class RowColumn
         ' Height is measured once for the 12 pt title font, not the control's 9 pt Font, and is
         ' truncated to whole pixels.
         Me.TextHeight = g.MeasureString("X", Me.TextFont).Height
+        g.Dispose()
 
     End Sub
 
@@ -70,7 +71,7 @@ Public Class RowColumn
                 dPartWidth = Me.GetHourWidth / Me.DraggablePartsPerHour
                 _Pos = 0
 
-                If oTaskElement.ParentID = Me.ParentID And oTaskElement.DayDate = Me.DayDate Then       'This task is being dragged within the same Row
+                If oTaskElement.ParentID = Me.ParentID And oTaskElement.DayDate = Me.DayDate And Not oTaskElement.Overhang Then       'This task is being dragged within the same Row
 
                     Dim oX As Decimal = oTaskElement.DragOffsetX / (dPartWidth)
                     ' Pos is stored as a fraction of the row: the slot index divided by
@@ -82,8 +83,8 @@ Public Class RowColumn
 
                 Else                                                                                    'This task is being dragged from another Row
 
-                    ' A task from another row has no grab offset applied, so slot 12 of 40 lands
-                    ' at 0.3.
+                    ' A task from another row or from an overhang row has no grab offset applied,
+                    ' as in DragOver, so slot 12 of 40 lands at 0.3.
                     _Pos = Math.Round(DraggedOverPart / Me.DraggableParts, 3)
 
                 End If
@@ -482,6 +483,8 @@ Public Class RowColumn
             If ot.ID = lID Then
                 Me.LocalTasks.Remove(i)
                 Me.Controls.Remove(ot)
+                Me.LocalUsedHours = Me.LocalUsedHours - ot.Hours
+                Me.LocalAvailableHours = Me.LocalHours - Me.LocalUsedHours
                 ' ResizeAll recomputes OverhangHours from the remaining tasks.
                 ResizeAll()
                 Return True
@@ -535,6 +538,7 @@ Public Class RowColumn
                             ' drop target. Only a slot of 0 is cleared, which makes a drop here
                             ' ignored.
                             If DraggedOverPart = 0 Then DraggedOverPart = -1
+                            DeBrush.Dispose()
                             Exit Sub
                         ElseIf ot.Left > _Left Then                                                 'Not over a task, so we're in the gap before it
                             Exit For
@@ -554,6 +558,7 @@ Public Class RowColumn
                 graph.Clear(IIf(Me.LocalBlockDay, Me.BackColor, Color.White))
                 ShadeHours(graph)
                 graph.FillRectangle(DeBrush, _Left, 0, _Width, _Height)
+                graph.Dispose() : DeBrush.Dispose()
             End If
         End If
     End Sub
@@ -569,12 +574,12 @@ Public Class RowColumn
         Dim _Overhang As Decimal
         Dim _Width As Decimal
 
-        ' With no tasks nothing is recomputed, and OverhangHours keeps its last value.
+        ' With no tasks there is no overhang either.
+        Me.LocalOverhangHours = 0
         If Me.LocalTasks.Count Then
             _HourWidth = Me.GetHourWidth()
             _Overhang = 0
             _Height = Me.Height
-            Me.LocalOverhangHours = 0
 
             For Each ot As TaskElement In Me.LocalTasks
                 With ot
@@ -604,7 +609,9 @@ Public Class RowColumn
             ' Centres the title vertically using that stored height.
             Dim YPos As Integer = (CDbl(mHeight) / 2) - (CDbl(Me.TextHeight) / 2)
 
-            graph.DrawString(Me.LocalTitle, Me.TextFont, New SolidBrush(Me.ForeColor), 4, YPos)
+            Dim TitleBrush As New SolidBrush(Me.ForeColor)
+            graph.DrawString(Me.LocalTitle, Me.TextFont, TitleBrush, 4, YPos)
+            TitleBrush.Dispose()
         Else
             ' Hours are shaded only when there is no title.
             ShadeHours(graph)
@@ -640,6 +647,7 @@ Public Class RowColumn
                 Dim _LeftHours As Integer = mWidth - (_HourWidth * _Hours)
                 G.FillRectangle(ShadeBrush, New Rectangle(_LeftHours, 0, _HourWidth * _Hours, mHeight))
             End If
+            ShadeBrush.Dispose()
         End If
     End Sub
 

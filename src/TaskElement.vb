@@ -94,6 +94,7 @@ Public Class TaskElement
         Me.Text1Height = g.MeasureString("X", Me.Text1Font).Height
         Me.Text2Font = New Font("Arial Narrow", 7)
         Me.Text2Height = g.MeasureString("X", Me.Text2Font).Height
+        g.Dispose()
 
     End Sub
 
@@ -808,6 +809,8 @@ Public Class TaskElement
             Thread.Sleep(200)
 
         End While
+        Pen.Dispose()
+        g.Dispose()
 
     End Sub
 
@@ -829,7 +832,7 @@ Public Class TaskElement
         Dim g As Graphics = e.Graphics
         Dim PaneLeft As Integer = Me.Width
         Dim PaneTop As Integer = Me.Height
-        Dim PaneBottom As Integer = Me.Bottom
+        Dim PaneBottom As Integer = Me.Height
         Dim PaneWidth As Integer
         Dim PaneHeight As Integer
         Dim PenMargin As Integer

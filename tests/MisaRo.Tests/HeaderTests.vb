@@ -58,6 +58,11 @@ Public Class HeaderTests
         Dim quarterDay As HeaderColumn = header.Columns(3)
         Assert.Equal({0.25D, 1D, 1D, 1D, 1D, 0.5D}, HourTags(quarterDay))
         Assert.InRange(Child(Of TableLayoutPanel)(quarterDay, "panHours").ColumnStyles.Cast(Of ColumnStyle).Sum(Function(s) s.Width), 99.5F, 100.5F)
+
+        ' Setting the hours again rebuilds the strip around the same first-hour label.
+        partDay.SetHours(#9:00:00 AM#, #11:30:00 AM#)
+        Assert.Equal({1D, 1D, 0.5D}, HourTags(partDay))
+        Assert.False(Child(Of Label)(partDay, "lblHour").IsDisposed)
     End Sub
 
     <Fact>

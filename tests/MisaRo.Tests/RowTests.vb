@@ -133,10 +133,18 @@ Public Class RowTests
         Assert.True(wed.RemoveTaskByID(2))
         Assert.Equal(0D, wed.OverhangHours)
         Assert.Equal(1, wed.TaskCount)
+        Assert.Equal(2D, wed.UsedHours)
+        Assert.Equal(6D, wed.AvailableHours)
 
         early.Pos = 0.5D
         wed.ResizeAll()
         Assert.Equal(120, early.Left)
+
+        ' The last task going takes its overrun with it.
+        Assert.True(wed.RemoveTaskByID(1))
+        wed.AddTask(New TaskElement With {.ID = 3, .Pos = 0.75D, .Hours = 3})
+        Assert.True(wed.RemoveTaskByID(3))
+        Assert.Equal(0D, wed.OverhangHours)
     End Sub
 
     <Fact>
@@ -184,7 +192,7 @@ Public Class RowTests
     <Fact>
     Public Sub DraggingARowOntoTheLowerHalfOfAnother_RaisesRowDropWithPartTwo()
         Dim target As New Row With {.ID = "1"}
-        Dim source As New Row With {.ID = "2", .Top = 100}
+        Dim source As New Row With {.ID = "2", .Top = 100, .Icon = "tick"}
         Using form As Form = Host(target, source)
             Dim drops As New List(Of String)
             AddHandler target.RowDrop, Sub(s, t, p) drops.Add(s.ID & ">" & t.ID & " part " & p)
@@ -199,6 +207,14 @@ Public Class RowTests
             Fire(title, "OnDragDrop", New DragEventArgs(New DataObject(target), 0, 0, 0, DragDropEffects.Move, DragDropEffects.None))
 
             Assert.Equal({"2>1 part 2"}, drops)
+
+            ' The dragged row's cursor is built once, not again on every feedback.
+            Dim sourceTitle As Panel = Child(Of Panel)(source, "panTitle")
+            Fire(sourceTitle, "OnGiveFeedback", New GiveFeedbackEventArgs(DragDropEffects.Move, False))
+            Dim dragCursor As Cursor = Cursor.Current
+            Fire(sourceTitle, "OnGiveFeedback", New GiveFeedbackEventArgs(DragDropEffects.Move, False))
+            Assert.NotSame(Cursors.Default, dragCursor)
+            Assert.Same(dragCursor, Cursor.Current)
         End Using
     End Sub
 
@@ -216,7 +232,13 @@ Public Class RowTests
             Fire(wed, "OnDragOver", e)
             Fire(wed, "OnDragDrop", e)
 
-            Assert.Equal({"8>P5C3 at 0.25"}, drops)
+            ' A task from this column's overhang row lands where its preview showed, with no grab offset.
+            e = New DragEventArgs(New DataObject(New TaskElement With {.ID = 9, .ParentID = 5, .DayDate = Monday.AddDays(2), .Overhang = True, .Hours = 1}), 0, 0, 0, DragDropEffects.Move, DragDropEffects.None)
+            Fire(wed, "OnDragEnter", e)
+            Fire(wed, "OnDragOver", e)
+            Fire(wed, "OnDragDrop", e)
+
+            Assert.Equal({"8>P5C3 at 0.25", "9>P5C3 at 0.25"}, drops)
         End Using
     End Sub
 

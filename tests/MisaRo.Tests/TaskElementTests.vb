@@ -72,6 +72,21 @@ Public Class TaskElementTests
     End Sub
 
     <Fact>
+    Public Sub Paint_WritesTheTextInsideATileThatSitsLowerInItsParent()
+        Dim tile As New TaskElement With {.BaseColor = Color.White, .Size = New Size(100, 40), .Top = 60, .Text1 = "WWWW", .Text2 = "WWWW"}
+        Using form As Form = Host(tile), bmp As New Bitmap(100, 40)
+            tile.DrawToBitmap(bmp, New Rectangle(0, 0, 100, 40))
+            Dim inked As Integer = 0
+            For x As Integer = 2 To 97
+                For y As Integer = 2 To 37
+                    If bmp.GetPixel(x, y).R < 128 Then inked += 1
+                Next
+            Next
+            Assert.True(inked > 20)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub AutoRefresh_Off_BatchesChangesIntoOneRepaint()
         Dim tile As New TaskElement
         Using form As Form = Host(tile)

@@ -324,7 +324,12 @@ Public Class JobRow
     Public Sub ClearAll()
         rcTasks1.ClearAll()
         rcTasks2.ClearAll()
+        ' Disposing a title also takes it out of panTitles, and the next AddTitle is the first again.
+        For Each oLabel As Label In LocalTitles
+            oLabel.Dispose()
+        Next
         LocalTitles = New Collection
+        LocalTitleCount = 0
     End Sub
 
     Private Sub Me_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles panTitles.GotFocus

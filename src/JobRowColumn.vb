@@ -199,6 +199,7 @@ Public Class JobRowColumn
                 ' matter.
                 LocalTasks.Remove(i)
                 Me.Controls.Remove(oTaskElement)
+                LocalTotalHours = LocalTotalHours - oTaskElement.Hours
                 ResizeAll()
                 Return True
             End If

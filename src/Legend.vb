@@ -25,9 +25,8 @@ Public Class Legend
     End Sub
 
     '--------------------------------------------------------------------------------
-    Public ReadOnly Property LegendCount() As Boolean
+    Public ReadOnly Property LegendCount() As Integer
         Get
-            ' Returns the count as a Boolean, so any nonzero count reads as True.
             Return LocalLegendCount
         End Get
     End Property
@@ -109,7 +108,9 @@ Public Class Legend
             ' The label gets this measured width plus 10, and AutoEllipsis shortens any text that
             ' is still too long. A dot advances NextX by its width plus 8, a label by its width
             ' plus 12.
-            Dim sTextWidth As Decimal = Me.CreateGraphics.MeasureString(sText, sFont).Width
+            Dim g As Graphics = Me.CreateGraphics
+            Dim sTextWidth As Decimal = g.MeasureString(sText, sFont).Width
+            g.Dispose()
             'other props
             .AutoSize = False
             .AutoEllipsis = True

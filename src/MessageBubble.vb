@@ -48,8 +48,9 @@ Public Class MessageBubble
 
     Public Sub ResizeToContent(Optional ByVal G As Graphics = Nothing)
         ' The setter of MessageText calls this outside a paint, so there is no Graphics to pass
-        ' in.
-        If G Is Nothing Then G = CreateGraphics()
+        ' in. One made here is disposed at the end.
+        Dim OwnGraphics As Boolean = G Is Nothing
+        If OwnGraphics Then G = CreateGraphics()
 
         Dim MessageDateFont As New Font(Me.Font.Name, Me.Font.Size * 0.8)
 
@@ -62,6 +63,7 @@ Public Class MessageBubble
         ' 155.
         Dim MaxMessageTextWidth As Integer = Me.ClientSize.Width * 0.8  ' The max width of the message bubble will be 80% of the client width
         Dim MessageDateHeight As Integer = MessageDateFont.GetHeight + 4
+        MessageDateFont.Dispose()
 
         ' We first want to get the width of the text string
         Dim MessageTextSize As Integer = G.MeasureString(MessageText, Me.Font).Width + 1
@@ -71,6 +73,7 @@ Public Class MessageBubble
         Dim MessageGP As New GraphicsPath
         MessageGP.AddString(MessageText, Me.Font.FontFamily, Me.Font.Style, Me.Font.Size, New Point(0, 0), Nothing)
         Dim MessagePathWidth As Integer = MessageGP.GetBounds.Width
+        MessageGP.Dispose()
 
 
         ' Measure the width of the string
@@ -87,6 +90,7 @@ Public Class MessageBubble
         End If
 
         BubbleHeight = BubbleMessageHeight + PaddingT + PaddingB
+        If OwnGraphics Then G.Dispose()
 
         ' The control is one date line plus 4 px, then the bubble.
         ContentHeight = MessageDateHeight + BubbleHeight
@@ -155,6 +159,7 @@ Public Class MessageBubble
                 G.DrawImage(My.Resources.mobile2, P)
             End If
         End If
+        DateFont.Dispose()
     End Sub
 
     Private Sub FillRoundedRectangle(ByVal G As Graphics, ByVal R As Rectangle, ByVal D As Integer, ByVal B As Brush)
@@ -169,6 +174,7 @@ Public Class MessageBubble
         GP.AddArc(R.Right - D * 2, R.Bottom - D * 2, D * 2, D * 2, 0, 90)
         GP.AddArc(R.Left, R.Bottom - D * 2, D * 2, D * 2, 90, 90)
         G.FillPath(B, GP)
+        GP.Dispose()
         ' Restore the caller's smoothing mode so later drawing on G is not affected.
         G.SmoothingMode = Old
     End Sub

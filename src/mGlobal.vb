@@ -25,7 +25,7 @@ Module mGlobal
     ''' <summary>
     ''' The "#" zero section makes zero show as an empty string. For example, 2.5 shows as "2.5".
     ''' </summary>
-    Public Const FMTDecimal As String = "0.##;0.##;#"
+    Public Const FMTDecimal As String = "0.##;-0.##;#"
 
     ''' <summary>
     ''' Read once from the current culture when the module first loads. A later culture change does
@@ -125,6 +125,8 @@ Module mGlobal
         ' Both device contexts must be released before either Graphics or the bitmap is used again
         ' by GDI+.
         bmGr.ReleaseHdc(hdc_bitmap)
+        bmGr.Dispose()
+        formGr.Dispose()
 
         Return bm
     End Function

@@ -18,6 +18,13 @@ Public Class JobRowTests
         Assert.Equal(2, row.TitlePanel.ColumnCount)
         Assert.Equal(77L, row.TaskPanel.ParentID)
         Assert.Equal(77L, row.TaskPanel2.ParentID)
+
+        ' Clearing the row takes its titles away, so the next title is the first again.
+        row.ClearAll()
+        row.AddTitle("job", "J101", 60)
+        Assert.Equal(1, row.TitlePanel.Controls.Count)
+        Assert.Equal(60, row.TitlePanel.Width)
+        Assert.Equal("J101", row.Titles(1).Text)
     End Sub
 
     <Fact>
@@ -43,6 +50,7 @@ Public Class JobRowTests
 
         Assert.True(lane.RemoveTaskByID(2))
         Assert.False(lane.RemoveTaskByID(2))
+        Assert.Equal(3D, lane.TotalHours)
         Assert.Equal(100, third.Left)
         Assert.Null(lane.TaskByID(2))
 

@@ -14,6 +14,7 @@ Public Class TileTests
         Dim labels As Label() = legend.Controls.OfType(Of Label).ToArray()
 
         Assert.Equal(2, dots.Length)
+        Assert.Equal(2, legend.LegendCount)
         Assert.Equal(Child(Of MetroButton)(legend, "butToggle").Right + 8, dots(0).Left)
         Assert.Equal(dots(0).Right + 8, labels(0).Left)
         Assert.Equal(labels(0).Right + 12, dots(1).Left)

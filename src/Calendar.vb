@@ -130,7 +130,7 @@ Public Class Calendar
     End Sub
 
     Private Sub FillDatesInGrid()
-        On Error GoTo L0
+        On Error GoTo ErrorHandler
         Dim i As Integer, j As Integer
         Dim DayOfWeek As Integer = 0
 
@@ -180,7 +180,7 @@ Public Class Calendar
             Next
         Next
 
-L0:
+ErrorHandler:
         cConverter.ShowError(Err, "")
     End Sub
 

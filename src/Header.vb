@@ -24,7 +24,7 @@ Public Class Header
     ''' NextColor restarts at ColumnColor1 here and in ClearColumns, so a new ColumnColor1 reaches
     ''' the next column only after one of those.
     ''' </summary>
-    Private Sub BoardRow_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub Header_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         'init
         NextColor = LocalColumnColor1
     End Sub
@@ -138,8 +138,8 @@ Public Class Header
         Set(ByVal Value As Boolean)
             ' Columns added later also take this value in AddColumn.
             LocalShowColumns = Value
-            For Each RA As HeaderColumn In LocalColumns
-                RA.Visible = LocalShowColumns
+            For Each oColumn As HeaderColumn In LocalColumns
+                oColumn.Visible = LocalShowColumns
             Next
         End Set
     End Property
@@ -166,8 +166,8 @@ Public Class Header
             Else
                 panTitle.Width = 175
             End If
-            For Each RA As HeaderColumn In LocalColumns
-                RA.SmallMode = LocalSmallMode
+            For Each oColumn As HeaderColumn In LocalColumns
+                oColumn.SmallMode = LocalSmallMode
             Next
         End Set
     End Property

@@ -42,7 +42,7 @@ Public Class JobBoard
 
     End Sub
 
-    Private Sub BoardRow_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub JobBoard_Load(sender As Object, e As EventArgs) Handles MyBase.Load
 
     End Sub
 

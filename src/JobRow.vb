@@ -86,13 +86,13 @@ Public Class JobRow
 
     Private Sub AddControlHandlers(ByVal oControl As Control)
 
-        For Each femrControl As Control In oControl.Controls
-            AddHandler femrControl.DoubleClick, AddressOf Me_DoubleClick
-            AddHandler femrControl.MouseDown, AddressOf Me_MouseDown
+        For Each oChildControl As Control In oControl.Controls
+            AddHandler oChildControl.DoubleClick, AddressOf Me_DoubleClick
+            AddHandler oChildControl.MouseDown, AddressOf Me_MouseDown
             ' Controls inside a JobRowColumn are not walked, so its tasks do not raise row events
             ' and instead report through their own Task_ events.
-            If femrControl.Controls.Count > 0 And TypeOf femrControl Is JobRowColumn = False Then
-                AddControlHandlers(femrControl)
+            If oChildControl.Controls.Count > 0 And TypeOf oChildControl Is JobRowColumn = False Then
+                AddControlHandlers(oChildControl)
             End If
         Next
 
@@ -247,10 +247,10 @@ Public Class JobRow
 
     Public ReadOnly Property Title(ByVal sKey As String) As Label
         Get
-            For Each flblSearch As Label In LocalTitles
+            For Each oLabel As Label In LocalTitles
                 ' The first label whose Name matches wins, so a duplicate key cannot be reached
                 ' here, and Nothing is returned when there is no match.
-                If flblSearch.Name = sKey Then Return flblSearch
+                If oLabel.Name = sKey Then Return oLabel
             Next
             Return Nothing
         End Get

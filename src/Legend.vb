@@ -17,7 +17,7 @@ Public Class Legend
         ' Add any initialization after the InitializeComponent() call.
     End Sub
 
-    Private Sub BoardRow_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub Legend_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
     End Sub
 
     Private Sub butToggle_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles butToggle.Click

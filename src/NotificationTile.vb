@@ -5,7 +5,7 @@ Public Class NotificationTile
     Private LocalSelected As Boolean
     Private LocalHideInitials As Boolean = False
 
-    Private Sub UserTile_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub NotificationTile_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' Until Load runs this is Color.Empty, so a mouse leave or Selected = False before then
         ' applies an empty colour.
         LocalBackColor = Me.BackColor
@@ -15,19 +15,19 @@ Public Class NotificationTile
         Me.panDetails.Width = Me.butClose.Left - panDetails.Left
     End Sub
 
-    Private Sub UserTile_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.GotFocus
+    Private Sub NotificationTile_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.GotFocus
         Me.ControlMouseEnter()
     End Sub
 
-    Private Sub UserTile_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.LostFocus
+    Private Sub NotificationTile_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.LostFocus
         Me.ControlMouseLeave()
     End Sub
 
-    Private Sub UserTile_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.MouseEnter
+    Private Sub NotificationTile_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.MouseEnter
         Me.ControlMouseEnter()
     End Sub
 
-    Private Sub UserTile_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.MouseLeave
+    Private Sub NotificationTile_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.MouseLeave
         Me.ControlMouseLeave()
     End Sub
 

@@ -90,7 +90,7 @@ Public Class Row
 
 #Region "Control Events"
 
-    Private Sub BoardRow_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub Row_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
     End Sub
 
     ''' <summary>
@@ -99,19 +99,19 @@ Public Class Row
     ''' string must match the one checked in Me_DragEnter and Me_DragOver.
     ''' </summary>
     Private Sub Me_DragDrop(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles panTitle.DragDrop
-        Dim TargetPanel As Row
-        Dim SourcePanel As Row
+        Dim TargetRow As Row
+        Dim SourceRow As Row
 
         'Get the source and target panels
         Me.Refresh()
-        SourcePanel = e.Data.GetData("MisaRo.Row")
+        SourceRow = e.Data.GetData("MisaRo.Row")
 
-        TargetPanel = Me
+        TargetRow = Me
         ' Dropping a row onto itself raises nothing. DraggedOverPart is 1 for the upper half of
         ' the title and 2 for the lower half, as set in Me_DragOver.
-        If SourcePanel IsNot TargetPanel Then
+        If SourceRow IsNot TargetRow Then
             'Inform parent form that the drop is complete
-            RaiseEvent RowDrop(SourcePanel, TargetPanel, DraggedOverPart)
+            RaiseEvent RowDrop(SourceRow, TargetRow, DraggedOverPart)
         End If
         ' Reset so the next drag over this row redraws its line even if it lands on the same half.
         DraggedOverPart = 0
@@ -557,11 +557,11 @@ Public Class Row
     ''' </summary>
     Public ReadOnly Property ColumnByDate(ByVal dDate As Date) As RowColumn
         Get
-            Dim ofColumn As RowColumn
+            Dim oColumn As RowColumn
             For iLoop As Integer = 1 To LocalColumns.Count
-                ofColumn = CType(LocalColumns.Item(iLoop), RowColumn)
-                If ofColumn.DayDate = dDate Then
-                    Return ofColumn
+                oColumn = CType(LocalColumns.Item(iLoop), RowColumn)
+                If oColumn.DayDate = dDate Then
+                    Return oColumn
                 End If
             Next
             Return Nothing
@@ -569,11 +569,11 @@ Public Class Row
     End Property
     Public ReadOnly Property ColumnByName(ByVal sName As String) As RowColumn
         Get
-            Dim ofColumn As RowColumn
+            Dim oColumn As RowColumn
             For iLoop As Integer = 1 To LocalColumns.Count
-                ofColumn = CType(LocalColumns.Item(iLoop), RowColumn)
-                If ofColumn.Name = sName Then
-                    Return ofColumn
+                oColumn = CType(LocalColumns.Item(iLoop), RowColumn)
+                If oColumn.Name = sName Then
+                    Return oColumn
                 End If
             Next
             Return Nothing

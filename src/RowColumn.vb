@@ -507,7 +507,7 @@ Public Class RowColumn
             If Not mNewPos = DraggedOverPart Then
 
                 Dim oTaskElement As TaskElement = e.Data.GetData("MisaRo.TaskElement")
-                Dim DeBrush As New SolidBrush(oTaskElement.BaseColor)
+                Dim PreviewBrush As New SolidBrush(oTaskElement.BaseColor)
                 Dim graph As Graphics
 
                 Dim _Width As Integer
@@ -538,7 +538,7 @@ Public Class RowColumn
                             ' drop target. Only a slot of 0 is cleared, which makes a drop here
                             ' ignored.
                             If DraggedOverPart = 0 Then DraggedOverPart = -1
-                            DeBrush.Dispose()
+                            PreviewBrush.Dispose()
                             Exit Sub
                         ElseIf ot.Left > _Left Then                                                 'Not over a task, so we're in the gap before it
                             Exit For
@@ -557,8 +557,8 @@ Public Class RowColumn
                 ' background image and title until the next Refresh.
                 graph.Clear(IIf(Me.LocalBlockDay, Me.BackColor, Color.White))
                 ShadeHours(graph)
-                graph.FillRectangle(DeBrush, _Left, 0, _Width, _Height)
-                graph.Dispose() : DeBrush.Dispose()
+                graph.FillRectangle(PreviewBrush, _Left, 0, _Width, _Height)
+                graph.Dispose() : PreviewBrush.Dispose()
             End If
         End If
     End Sub

@@ -231,17 +231,17 @@ Public Class UserTile
         If LocalCounter <> "" Then
             ' The bubble diameter follows the counter font. At 9pt, CInt(22.5) rounds to even,
             ' giving 22 pixels.
-            Dim le As Integer = CInt(lblCounter.Font.Size * 2.5)
+            Dim Diameter As Integer = CInt(lblCounter.Font.Size * 2.5)
             ' This is right-aligned with a 4 pixel margin and centred vertically. For a 200x40
             ' tile it gives X = 174 and Y = 9.
-            Dim r As New Rectangle(Width - le - 4, CInt(Height / 2 - le / 2), le, le)
+            Dim r As New Rectangle(Width - Diameter - 4, CInt(Height / 2 - Diameter / 2), Diameter, Diameter)
             g.SmoothingMode = Drawing2D.SmoothingMode.HighQuality
             g.FillEllipse(Brushes.Black, r)
             ' lblCounter stays hidden; its font and size only position the painted text inside the
             ' circle, with a small fixed nudge.
-            Dim leX As Integer = CInt((r.Left + (r.Width / 2 - lblCounter.Width / 2)) + 2)
-            Dim leY As Integer = CInt((r.Top + (r.Height / 2 - lblCounter.Height / 2)) + 1)
-            g.DrawString(LocalCounter, lblCounter.Font, Brushes.White, leX, leY)
+            Dim TextX As Integer = CInt((r.Left + (r.Width / 2 - lblCounter.Width / 2)) + 2)
+            Dim TextY As Integer = CInt((r.Top + (r.Height / 2 - lblCounter.Height / 2)) + 1)
+            g.DrawString(LocalCounter, lblCounter.Font, Brushes.White, TextX, TextY)
         End If
     End Sub
 

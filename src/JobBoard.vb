@@ -488,7 +488,6 @@ Public Class JobBoard
     ''' </summary>
     Public Function GetTasksByID(Optional lBoardID As Long = -1, Optional lJobID As Long = -1, Optional lTaskID As Long = -1, Optional lSubTaskID As Long = -1) As Collection
 
-        Dim iC As Integer
         Dim oColTasks As New Collection
         Dim oJobRow As JobRow
         Dim oJobRowColumn As JobRowColumn

@@ -388,8 +388,8 @@ Public Class Row
             If Not e.Data.GetData("MisaRo.Row").ID = ID Then
                 Dim DroppedPart As Decimal
 
-                DroppedPart = System.Math.Truncate(PointToClient(System.Windows.Forms.Cursor.Position).Y)
-                DroppedPart = IIf((Convert.ToDouble(DroppedPart) > panTitle.Height / 2), 2, 1)
+                DroppedPart = PointToClient(System.Windows.Forms.Cursor.Position).Y
+                DroppedPart = IIf(DroppedPart > panTitle.Height / 2, 2, 1)
 
                 If DroppedPart <> DraggedOverPart Then
                     DraggedOverPart = DroppedPart
@@ -456,25 +456,24 @@ Public Class Row
     Private Sub ResizeColumns()
         'Resize the columns based on the hour values entered
         If LocalColumns.Count = 0 Then Exit Sub
-        Dim oColumns As TableLayoutPanel = panRow
         Dim oColumn As RowColumn
         Dim dVarWidth As Decimal
         Dim dActualWidth As Decimal = 0
 
         ' The panel is hidden while its styles are rebuilt, so it is not laid out after every
         ' added style.
-        oColumns.Visible = False
+        panRow.Visible = False
         ' This also drops the two column styles the designer added.
-        oColumns.ColumnStyles.Clear()
+        panRow.ColumnStyles.Clear()
 
         'Based on the calculated hours total, size each column proportionately
         For Each oColumn In LocalColumns
             If ShrinkToFit Then
                 dVarWidth = (oColumn.Hours / TotalHourSpan) * 100
-                oColumns.ColumnStyles.Add(New ColumnStyle(SizeType.Percent, dVarWidth))
+                panRow.ColumnStyles.Add(New ColumnStyle(SizeType.Percent, dVarWidth))
             Else
                 dVarWidth = oColumn.Hours * 30
-                oColumns.ColumnStyles.Add(New ColumnStyle(SizeType.Absolute, dVarWidth))
+                panRow.ColumnStyles.Add(New ColumnStyle(SizeType.Absolute, dVarWidth))
             End If
             dActualWidth += dVarWidth
         Next
@@ -482,13 +481,12 @@ Public Class Row
         ' The suggested width is the column total plus the title width to its left.
         RowSuggestedWidth = dActualWidth + panRow.Left
         If ShrinkToFit Then
-            oColumns.Dock = DockStyle.Fill
+            panRow.Dock = DockStyle.Fill
         Else
-            oColumns.Dock = DockStyle.Left
-            oColumns.Width = dActualWidth
+            panRow.Dock = DockStyle.Left
+            panRow.Width = dActualWidth
         End If
-        oColumns.Visible = True
-        oColumns = Nothing
+        panRow.Visible = True
 
     End Sub
 #End Region

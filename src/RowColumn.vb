@@ -607,7 +607,7 @@ Public Class RowColumn
 
         If Me.LocalTitle <> "" Then
             ' Centres the title vertically using that stored height.
-            Dim YPos As Integer = (CDbl(mHeight) / 2) - (CDbl(Me.TextHeight) / 2)
+            Dim YPos As Integer = mHeight / 2 - Me.TextHeight / 2
 
             Dim TitleBrush As New SolidBrush(Me.ForeColor)
             graph.DrawString(Me.LocalTitle, Me.TextFont, TitleBrush, 4, YPos)
@@ -636,13 +636,13 @@ Public Class RowColumn
                 ' work start 08:00 shade the first 100 px. Day end 20:00 and work end 17:00 shade
                 ' 150 px from x = 550. Dates take part in the subtraction, so all four times need
                 ' the same date.
-                _Hours = ((CDate(Me.WorkStartTime) - (CDate(Me.DayStartTime))).TotalHours)
+                _Hours = (Me.WorkStartTime - Me.DayStartTime).TotalHours
                 ' A work start before the day start gives a negative span. Zero width draws
                 ' nothing.
                 If _Hours < 0 Then _Hours = 0
                 G.FillRectangle(ShadeBrush, New Rectangle(0, 0, _HourWidth * _Hours, mHeight))
 
-                _Hours = (CDate(Me.DayEndTime) - (CDate(Me.WorkEndTime))).TotalHours
+                _Hours = (Me.DayEndTime - Me.WorkEndTime).TotalHours
                 If _Hours < 0 Then _Hours = 0
                 Dim _LeftHours As Integer = mWidth - (_HourWidth * _Hours)
                 G.FillRectangle(ShadeBrush, New Rectangle(_LeftHours, 0, _HourWidth * _Hours, mHeight))
